@@ -88,7 +88,7 @@ Public Class frmCatalogo
             btnGuardarArquivo.Enabled = True
 
         Else
-            picImagem.Image = Image.FromFile(Application.StartupPath & "\" & "no_picture.jpg", True)
+            picImagem.Image = Image.FromFile(Application.StartupPath & IO.Path.DirectorySeparatorChar & "no_picture.jpg", True)
             btnApagarImagem.Enabled = False
             btnImprimir.Enabled = False
             btnGuardarArquivo.Enabled = False
@@ -654,8 +654,8 @@ Public Class frmCatalogo
             picImagem.Image = Image.FromFile(txtImagemCapa.Text)
             ' Dropping the last part leaves the folder: C:\capas\a.jpg splits into C:, capas and
             ' a.jpg, UBound is 2, and joining the first two gives C:\capas.
-            Partes = [OF].FileName.Split("\")
-            Path = String.Join("\", Partes, 0, UBound(Partes))
+            Partes = [OF].FileName.Split(IO.Path.DirectorySeparatorChar)
+            Path = String.Join(IO.Path.DirectorySeparatorChar, Partes, 0, UBound(Partes))
 
             ' File number 1 is reused, and OpenMode.Output replaces the previously saved folder.
             FileOpen(1, Application.StartupPath & "\config.ini", OpenMode.Output)
@@ -688,7 +688,7 @@ Public Class frmCatalogo
         btnApagarImagem.Enabled = False
         btnImprimir.Enabled = False
         btnGuardarArquivo.Enabled = False
-        picImagem.Image = Image.FromFile(Application.StartupPath & "\no_picture.jpg")
+        picImagem.Image = Image.FromFile(Application.StartupPath & IO.Path.DirectorySeparatorChar & "no_picture.jpg")
         MsgBox("Imagem deletada !")
 
     End Sub
@@ -883,8 +883,8 @@ Public Class frmCatalogo
 
         If Resultado = DialogResult.OK Then
             picImagem.Image.Save(SD.FileName)
-            Partes = SD.FileName.Split("\")
-            Path = String.Join("\", Partes, 0, UBound(Partes))
+            Partes = SD.FileName.Split(IO.Path.DirectorySeparatorChar)
+            Path = String.Join(IO.Path.DirectorySeparatorChar, Partes, 0, UBound(Partes))
 
             FileOpen(1, Application.StartupPath & "\config.ini", OpenMode.Output)
             PrintLine(1, Path)

@@ -53,7 +53,7 @@ namespace Catalog
         //Событие изменения текущего рекорда на bindingSource
         private void bind_elem_PositionChanged(object sender, EventArgs e)
         {
-            if (bind_elem.Current == null)
+            if (bind_elem.Position < 0 || bind_elem.Current == null)
             {
                 return;
             }
@@ -231,6 +231,7 @@ namespace Catalog
 
             bind_elem.DataSource = dt;
             dataGridView1.DataSource = bind_elem;
+            MonoGridColumns();
 
             //Убирем лишние столбцы
             dataGridView1.Columns.RemoveAt(0);
@@ -372,6 +373,21 @@ namespace Catalog
             }
         }
 
+        //Под Mono столбцы после Columns.Clear() не создаются заново, а для byte[] ("datasheet") не создаются вовсе:
+        //привязываем таблицу заново и ставим пустой столбец на место "datasheet", чтобы удаление по позициям совпало
+        private void MonoGridColumns()
+        {
+            if (dataGridView1.Columns.Count == 0)
+            {
+                dataGridView1.DataSource = null;
+                dataGridView1.DataSource = bind_elem;
+            }
+            if (!dataGridView1.Columns.Contains("datasheet"))
+            {
+                dataGridView1.Columns.Insert(4, new DataGridViewTextBoxColumn());
+            }
+        }
+
         //Перегрузка функции обновления (для поисковик)
         private void Form1_Load(DataTable dt)
         {
@@ -381,6 +397,7 @@ namespace Catalog
             {
                 bind_elem.DataSource = dt;
                 dataGridView1.DataSource = bind_elem;
+                MonoGridColumns();
 
                 //Убирем лишние столбцы
                 dataGridView1.Columns.RemoveAt(0);
@@ -896,6 +913,7 @@ namespace Catalog
 
                    forCp.id = (int)((DataRowView)bind_elem[num_row])["id"];
                    forCp.name = ((DataRowView)bind_elem[num_row])["name"].ToString();
+                   forCp.description = ((DataRowView)bind_elem[num_row])["description"].ToString();
                    forCp.count = (int)((DataRowView)bind_elem[num_row])["count"];
                    forCp.id_korpus = (int)((DataRowView)bind_elem[num_row])["id_korpus"];
                    forCp.id_cat = (int)((DataRowView)bind_elem[num_row])["id_tree"];

@@ -1,0 +1,10 @@
+namespace Catalog
+{
+    partial class ChangeElement
+    {
+        private void InitializeComponent()
+        {
+            this.Text = "Изменить компонент";
+        }
+    }
+}

@@ -1,0 +1,10 @@
+namespace Catalog
+{
+    partial class ChangeTreeNode
+    {
+        private void InitializeComponent()
+        {
+            this.Text = "Изменить каталог";
+        }
+    }
+}

@@ -1,0 +1,11 @@
+namespace Catalog
+{
+    partial class IncreaseComponent
+    {
+        private void InitializeComponent()
+        {
+            this.button_ok.Text = "Пополнить";
+            this.Text = "Пополнение";
+        }
+    }
+}

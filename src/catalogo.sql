@@ -1,0 +1,2 @@
+CREATE TABLE lista (id INTEGER PRIMARY KEY AUTOINCREMENT, tipo TEXT, titulo TEXT, descricao TEXT, emprestado YESNO NOT NULL DEFAULT 0, nome_pessoa TEXT, data TEXT, email TEXT);
+CREATE TABLE capas (id INTEGER PRIMARY KEY AUTOINCREMENT, id_imagem INTEGER, imagem BLOB);

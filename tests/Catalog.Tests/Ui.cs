@@ -1,0 +1,113 @@
+using System;
+using System.Collections.Generic;
+using System.Data;
+using System.Linq;
+using System.Reflection;
+using System.Windows.Forms;
+using MySql.Data.MySqlClient;
+using Xunit;
+
+[assembly: CollectionBehavior(DisableTestParallelization = true)]
+
+namespace Catalog.Tests
+{
+    // Drives the forms as a user would: private controls and handlers by name, and every modal dialog
+    // that opens while an action runs handed to a handler from a WinForms timer.
+    static class Ui
+    {
+        const BindingFlags Any = BindingFlags.Instance | BindingFlags.NonPublic | BindingFlags.Public;
+
+        public static T Get<T>(object owner, string name)
+        {
+            for (Type t = owner.GetType(); t != null; t = t.BaseType)
+            {
+                FieldInfo f = t.GetField(name, Any);
+                if (f != null) return (T)f.GetValue(owner);
+            }
+            throw new MissingFieldException(name);
+        }
+
+        public static object Call(object owner, string name, params object[] args)
+        {
+            MethodInfo m = owner.GetType().GetMethods(Any).First(x => x.Name == name && x.GetParameters().Length == args.Length
+                && (args.Length == 0 || x.GetParameters()[0].ParameterType.IsInstanceOfType(args[0]) || args[0] == null));
+            try { return m.Invoke(owner, args); }
+            catch (TargetInvocationException e) { System.Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(e.InnerException).Throw(); throw; }
+        }
+
+        // Runs action; each dialog it opens goes to handle once. Returns the dialogs' captions in order.
+        public static List<string> Dialogs(Action action, Action<Form> handle)
+        {
+            List<string> seen = new List<string>();
+            List<Form> known = Application.OpenForms.Cast<Form>().ToList();
+            Timer timer = new Timer { Interval = 50 };
+            timer.Tick += (s, e) =>
+            {
+                foreach (Form f in Application.OpenForms.Cast<Form>().Where(f => f.Visible && !known.Contains(f)).ToList())
+                {
+                    known.Add(f);
+                    seen.Add(f.Text);
+                    handle(f);
+                }
+            };
+            timer.Start();
+            try { action(); }
+            finally { timer.Stop(); timer.Dispose(); }
+            return seen;
+        }
+
+        // Answers every dialog with the given result.
+        public static List<string> Answer(DialogResult answer, Action action)
+        {
+            return Dialogs(action, f => f.DialogResult = answer);
+        }
+
+        public static void Fill(Form form, params string[] nameValues)
+        {
+            for (int i = 0; i < nameValues.Length; i += 2)
+                Get<Control>(form, nameValues[i]).Text = nameValues[i + 1];
+        }
+    }
+
+    // A fresh catalog_test database (schema from the program) for each test class instance.
+    public class Db : IDisposable
+    {
+        public Db()
+        {
+            Settings.GetInstance().database = "catalog_test";
+            foreach (string table in new[] { "tree", "korpus", "elements", "operations" })
+                Exec("delete from " + table);
+        }
+
+        public static void Exec(string sql, params object[] values)
+        {
+            MySqlCommand cm = Connection.GetInstance().CreateCommand();
+            cm.CommandText = sql;
+            for (int i = 0; i < values.Length; i++) cm.Parameters.AddWithValue("@p" + i, values[i]);
+            cm.ExecuteNonQuery();
+        }
+
+        public static object Scalar(string sql, params object[] values)
+        {
+            MySqlCommand cm = Connection.GetInstance().CreateCommand();
+            cm.CommandText = sql;
+            for (int i = 0; i < values.Length; i++) cm.Parameters.AddWithValue("@p" + i, values[i]);
+            return cm.ExecuteScalar();
+        }
+
+        public static int Tree(string name, int id_parent)
+        {
+            Exec("insert into tree(name, id_parent) values(@p0, @p1)", name, id_parent);
+            return Convert.ToInt32(Scalar("select LAST_INSERT_ID()"));
+        }
+
+        public static int Element(string name, int count, int id_tree, int porog = 0, string smd = "", int id_korpus = 0, string description = "", byte[] datasheet = null)
+        {
+            Exec("insert into elements(name, count, description, datasheet, id_korpus, id_tree, num_cell, smd, porog) values(@p0, @p1, @p2, @p3, @p4, @p5, 1, @p6, @p7)",
+                name, count, description, datasheet, id_korpus, id_tree, smd, porog);
+            return Convert.ToInt32(Scalar("select LAST_INSERT_ID()"));
+        }
+
+        public void Dispose() { }
+    }
+}
