@@ -497,7 +497,7 @@ Partial Public Class frmCatalogo
         Me.Panel6.Controls.Add(Me.txtTitulo)
         Me.Panel6.Controls.Add(Me.Label5)
         Me.Panel6.Controls.Add(Me.picImagem)
-        Me.Panel6.Controls.Add(Me.pnlDescricao)
+        Me.Controls.Add(Me.pnlDescricao)
         Me.Panel6.Location = New System.Drawing.Point(8, 104)
         Me.Panel6.Name = "Panel6"
         Me.Panel6.Size = New System.Drawing.Size(752, 336)
@@ -853,7 +853,7 @@ Partial Public Class frmCatalogo
         Me.pnlDescricao.Controls.Add(Me.lblDescricao)
         Me.pnlDescricao.Controls.Add(Me.Label11)
         Me.pnlDescricao.Controls.Add(Me.rtbDescricao)
-        Me.pnlDescricao.Location = New System.Drawing.Point(88, -80)
+        Me.pnlDescricao.Location = New System.Drawing.Point(104, 64)
         Me.pnlDescricao.Name = "pnlDescricao"
         Me.pnlDescricao.Size = New System.Drawing.Size(584, 296)
         Me.pnlDescricao.TabIndex = 19
