@@ -29,7 +29,8 @@ namespace Catalog.Tests
 
         public static object Call(object owner, string name, params object[] args)
         {
-            MethodInfo m = owner.GetType().GetMethods(Any).First(x => x.Name == name && x.GetParameters().Length == args.Length
+            MethodInfo m = Enumerable.Range(0, 4).Select(i => Enumerable.Range(0, i).Aggregate(owner.GetType(), (t, _) => t.BaseType ?? t))
+                .SelectMany(t => t.GetMethods(Any)).First(x => x.Name == name && x.GetParameters().Length == args.Length
                 && (args.Length == 0 || x.GetParameters()[0].ParameterType.IsInstanceOfType(args[0]) || args[0] == null));
             try { return m.Invoke(owner, args); }
             catch (TargetInvocationException e) { System.Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(e.InnerException).Throw(); throw; }
@@ -47,7 +48,8 @@ namespace Catalog.Tests
                 {
                     known.Add(f);
                     seen.Add(f.Text);
-                    handle(f);
+                    Form dialog = f;
+                    f.BeginInvoke((Action)(() => handle(dialog)));
                 }
             };
             timer.Start();
@@ -62,6 +64,11 @@ namespace Catalog.Tests
             return Dialogs(action, f => f.DialogResult = answer);
         }
 
+        public static void Set(object owner, string name, object value)
+        {
+            owner.GetType().GetField(name, Any).SetValue(owner, value);
+        }
+
         public static void Fill(Form form, params string[] nameValues)
         {
             for (int i = 0; i < nameValues.Length; i += 2)
@@ -74,9 +81,18 @@ namespace Catalog.Tests
     {
         public Db()
         {
+            Restart();
+            System.IO.File.Delete(System.IO.Path.Combine(Application.StartupPath, "settings.xml"));
             Settings.GetInstance().database = "catalog_test";
             foreach (string table in new[] { "tree", "korpus", "elements", "operations" })
                 Exec("delete from " + table);
+        }
+
+        // What a new start of the program finds: settings read again, no connection yet.
+        public static void Restart()
+        {
+            typeof(Settings).GetField("instance", BindingFlags.Static | BindingFlags.NonPublic).SetValue(null, null);
+            typeof(Connection).GetField("connection", BindingFlags.Static | BindingFlags.NonPublic).SetValue(null, null);
         }
 
         public static void Exec(string sql, params object[] values)
