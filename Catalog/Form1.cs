@@ -21,11 +21,13 @@ namespace Catalog
         //Конструктор
         public Form1()
         {
+            //Размер читаем до InitializeComponent: под Mono автомасштабирование вызывает Resize, который перезаписывает настройки
+            string width_main = settings.width_main, height_main = settings.height_main;
             InitializeComponent();
             try
             {
-                this.Width = Int32.Parse(settings.width_main);
-                this.Height = Int32.Parse(settings.height_main);
+                this.Width = Int32.Parse(width_main);
+                this.Height = Int32.Parse(height_main);
             }
             catch (Exception) {}
 

@@ -80,5 +80,65 @@ namespace Catalog.Tests
                 Assert.Equal("два", Ui.Get<TextBox>(form, "textBox_descript").Text);
             }
         }
-    }
+    
+        [Fact]
+        public void SearchByNameCorpusAndSmdCodeAndRefuseAQuote()
+        {
+            using (Form1 form = Open())
+            {
+                Click(form, Node(form, "Резисторы"));
+                TextBox search = Ui.Get<TextBox>(form, "textBox_search_elem");
+                ComboBox mode = Ui.Get<ComboBox>(form, "comboBox_type_search");
+                search.Text = "r2";
+                Assert.Equal(new[] { "R2" }, Names(form));
+                search.Text = "R'";
+                Assert.Equal("R", search.Text);
+                mode.SelectedIndex = 1;
+                search.Text = "080";
+                Assert.Equal(new[] { "R1", "R2" }, Names(form));
+                search.Text = "0603";
+                Assert.Empty(Names(form));
+                mode.SelectedIndex = 2;
+                search.Text = "2B";
+                Assert.Equal(new[] { "R2" }, Names(form));
+            }
+        }
+
+        [Fact]
+        public void CutComponentsArePastedWithTheirDescriptionsSkippingNamesAlreadyThere()
+        {
+            using (Form1 form = Open())
+            {
+                Element("R1", 1, capacitors);
+                Click(form, Node(form, "Резисторы"));
+                foreach (DataGridViewRow row in Grid(form).Rows) row.Selected = true;
+                Ui.Call(form, "вырезатьВыделенныеToolStripMenuItem_Click", null, System.EventArgs.Empty);
+                Click(form, Node(form, "Конденсаторы"));
+                Assert.Equal(new[] { "Результат вставки" }, Ui.Answer(DialogResult.OK, () => Ui.Call(form, "вставитьЭлементToolStripMenuItem_Click", null, System.EventArgs.Empty)));
+                Assert.Equal(new[] { "C1", "R1", "R2" }, Names(form));
+                Assert.Equal("два", Scalar("select description from elements where name='R2' and id_tree=@p0", capacitors));
+                Assert.Equal(resistors, System.Convert.ToInt32(Scalar("select id_tree from elements where name='R1' and count=10")));
+            }
+        }
+
+        [Fact]
+        public void TheWindowSizeIsKeptAcrossARestart()
+        {
+            using (Form1 form = Open())
+                form.Size = new Size(910, 520);
+            Restart();
+            using (Form1 again = new Form1())
+                Assert.Equal(new Size(910, 520), again.Size);
+        }
+
+        [Fact]
+        public void SqlRefusesWithAMessageWhenItCannotConnect()
+        {
+            Restart();
+            Settings.GetInstance().password = "wrong";
+            DataTable tree = null;
+            Assert.Equal(new[] { "Ошибка подлючения" }, Ui.Answer(DialogResult.OK, () => tree = new Sql().GetTreeByIdParent(0)));
+            Assert.Equal(0, tree.Rows.Count);
+        }
+}
 }
