@@ -160,6 +160,14 @@ Namespace Catalog.Tests
             Assert.Equal(Color.White.ToArgb(), CType(Ctl(Of PictureBox)("picImagem").Image, Bitmap).GetPixel(1, 1).ToArgb())
         End Sub
 
+        <Fact>
+        Public Sub EmailGoesToTheBorrowerWithTheTitleAndToTheAuthor()
+            Incluir("Thriller", "Musica", Nome:="Ana", Email:="ana@example.org")
+            Editar("Thriller")
+            Assert.Equal("mailto:ana@example.org?subject=Thriller&body=Estou solicitando a devolução do item emprestado.", Opened(Sub() Click(Form, "btnEmail")))
+            Assert.StartsWith("mailto:contato@autor.example?subject=", Opened(Sub() Click(Form, "btnEmailMe")))
+        End Sub
+
     End Class
 
 End Namespace

@@ -56,6 +56,19 @@ Namespace Catalog.Tests
             Return Seen
         End Function
 
+        ' What the desktop stand-in (stubs/desktop/open) was asked to open while Action ran.
+        Function Opened(ByVal Action As Action) As String
+            Dim Log As String = IO.Path.Combine(IO.Path.GetDirectoryName(Environment.GetEnvironmentVariable("HANDOFF_OPENER")), "opened.log")
+            Dim Linhas As Func(Of String()) = Function() If(IO.File.Exists(Log), IO.File.ReadAllLines(Log), New String() {})
+            Dim Antes As Integer = Linhas().Length
+            Action()
+            For I As Integer = 1 To 100
+                If Linhas().Length > Antes Then Exit For
+                Threading.Thread.Sleep(50)
+            Next
+            Return Linhas()(Antes).Split(vbTab)(1)
+        End Function
+
         Function Answer(ByVal Result As DialogResult, ByVal Action As Action) As List(Of String)
             Return Dialogs(Action, Sub(F) F.DialogResult = Result)
         End Function

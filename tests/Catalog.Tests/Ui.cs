@@ -64,6 +64,17 @@ namespace Catalog.Tests
             return Dialogs(action, f => f.DialogResult = answer);
         }
 
+        // What the desktop stand-in (stubs/desktop/open) was asked to open while action ran.
+        public static string Opened(Action action)
+        {
+            string log = System.IO.Path.Combine(System.IO.Path.GetDirectoryName(Environment.GetEnvironmentVariable("HANDOFF_OPENER")), "opened.log");
+            Func<string[]> lines = () => System.IO.File.Exists(log) ? System.IO.File.ReadAllLines(log) : new string[0];
+            int before = lines().Length;
+            action();
+            for (int i = 0; i < 100 && lines().Length == before; i++) System.Threading.Thread.Sleep(50);
+            return lines().Skip(before).First().Split('\t')[1];
+        }
+
         public static void Set(object owner, string name, object value)
         {
             owner.GetType().GetField(name, Any).SetValue(owner, value);

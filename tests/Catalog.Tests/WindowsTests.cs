@@ -117,12 +117,12 @@ namespace Catalog.Tests
             op(above, Sql.TypeOperation.DecreaseCount, start.AddDays(1), 7);
             System.IO.File.Delete("report.xml");
 
-            Ui.Dialogs(() => Ui.Call(form, "ToolStripMenuItem_report_order_excel_Click", null, EventArgs.Empty), f =>
+            string opened = Ui.Opened(() => Ui.Dialogs(() => Ui.Call(form, "ToolStripMenuItem_report_order_excel_Click", null, EventArgs.Empty), f =>
             {
-                if (!(f is Period)) { f.DialogResult = DialogResult.OK; return; }
                 Ui.Get<DateTimePicker>(f, "dateTimePicker_start").Value = start.AddHours(15);
                 Ui.Call(f, "button_ok_Click", null, EventArgs.Empty);
-            });
+            }));
+            Assert.Equal(System.IO.Path.GetFullPath("report.xml"), opened);
 
             XmlDocument xml = new XmlDocument();
             xml.Load("report.xml");
@@ -136,5 +136,27 @@ namespace Catalog.Tests
             XmlNode title = xml.SelectSingleNode("//ss:Cell", ns);
             Assert.Equal("3", title.Attributes["ss:MergeAcross"].Value);
         }
-    }
+    
+        [Fact]
+        public void DatasheetsOpenFromTheStoreOrAsASearchOnTheChosenSite()
+        {
+            byte[] pdf = { 37, 80, 68, 70, 45, 49 };
+            Element("NE555", 1, leaf, 0, "", 0, "", pdf);
+            Element("LM358", 1, leaf);
+            ClickCatalogue();
+            DataGridViewCellEventArgs datasheet = new DataGridViewCellEventArgs(4, 0);
+            BindingSource rows = Ui.Get<BindingSource>(form, "bind_elem");
+
+            rows.Position = 0;
+            string opened = Ui.Opened(() => Ui.Call(form, "dataGridView1_CellContentClick", null, datasheet));
+            Assert.Equal("tmp.pdf", System.IO.Path.GetFileName(opened));
+            Assert.Equal(pdf, System.IO.File.ReadAllBytes(opened));
+
+            rows.Position = 1;
+            Settings.GetInstance().ind_site_datasheet = "1";
+            Assert.Equal("http://www.alldatasheet.com/view.jsp?Searchword=LM358", Ui.Opened(() => Ui.Call(form, "dataGridView1_CellContentClick", null, datasheet)));
+            Settings.GetInstance().ind_site_datasheet = "2";
+            Assert.Equal("http://yandex.ru/yandsearch?text=LM358", Ui.Opened(() => Ui.Call(form, "dataGridView1_CellContentClick", null, datasheet)));
+        }
+}
 }
