@@ -43,26 +43,24 @@ namespace Catalog.Tests
             });
         }
 
-        static object Value(string sql, params object[] values) { return Scalar(sql, values); }
-
         [Fact]
         public void CataloguesAreAddedRenamedAndDeleted()
         {
             Select("Микросхемы");
             Dialog("button_add_cat_Click", "textBox_name", "Память");
-            Assert.Equal(parent, Convert.ToInt32(Value("select id_parent from tree where name='Память'")));
+            Assert.Equal(parent, Convert.ToInt32(Scalar("select id_parent from tree where name='Память'")));
             Assert.Contains("Память", Node("Микросхемы").Nodes.Cast<TreeNode>().Select(n => n.Text));
 
             Select("Память");
             Dialog("button_change_cat_Click", "textBox_name", "ОЗУ");
-            Assert.Equal(1, Convert.ToInt32(Value("select count(*) from tree where name='ОЗУ' and id_parent=@p0", parent)));
+            Assert.Equal(1, Convert.ToInt32(Scalar("select count(*) from tree where name='ОЗУ' and id_parent=@p0", parent)));
             Restart();
             using (Form1 again = new Form1())
                 Assert.Equal("ОЗУ", Ui.Get<TreeView>(again, "treeView1").Nodes[0].Nodes[0].Nodes[1].Text);
 
             Select("ОЗУ");
             Ui.Answer(DialogResult.Yes, () => Ui.Call(form, "button_del_cat_Click", null, EventArgs.Empty));
-            Assert.Equal(0, Convert.ToInt32(Value("select count(*) from tree where name='ОЗУ'")));
+            Assert.Equal(0, Convert.ToInt32(Scalar("select count(*) from tree where name='ОЗУ'")));
             Assert.DoesNotContain("ОЗУ", Node("Микросхемы").Nodes.Cast<TreeNode>().Select(n => n.Text));
         }
 
@@ -73,14 +71,14 @@ namespace Catalog.Tests
             Assert.Equal(new[] { "Подсказка" }, Dialog("button_change_cat_Click"));
             Assert.Equal(new[] { "Подсказка" }, Ui.Answer(DialogResult.Yes, () => Ui.Call(form, "button_del_cat_Click", null, EventArgs.Empty)));
             Assert.Equal(new[] { "Добавить каталог", "Подсказка" }, Dialog("button_add_cat_Click", "textBox_name", " "));
-            Assert.Equal(2, Convert.ToInt32(Value("select count(*) from tree")));
+            Assert.Equal(2, Convert.ToInt32(Scalar("select count(*) from tree")));
         }
 
         [Fact]
         public void ComponentsAreAddedEditedAndDeleted()
         {
             Exec("insert into korpus(name) values('DIP14')");
-            int korpus = Convert.ToInt32(Value("select id from korpus"));
+            int korpus = Convert.ToInt32(Scalar("select id from korpus"));
             string pdf = System.IO.Path.GetTempFileName();
             System.IO.File.WriteAllBytes(pdf, new byte[] { 37, 80, 68, 70, 1 });
 
@@ -116,7 +114,7 @@ namespace Catalog.Tests
             Select("Логика");
             Assert.Equal(new[] { "Добавить компонент", "Подсказка" }, Dialog("button_add_elem_Click", "textBox_name", "", "textBox_count", "1", "textBox_num_cell", "1", "textBox_porog", "1"));
             Assert.Equal(new[] { "Добавить компонент", "Подсказка" }, Dialog("button_add_elem_Click", "textBox_name", "X", "textBox_count", "много", "textBox_num_cell", "1", "textBox_porog", "1"));
-            Assert.Equal(0, Convert.ToInt32(Value("select count(*) from elements")));
+            Assert.Equal(0, Convert.ToInt32(Scalar("select count(*) from elements")));
         }
 
         [Fact]
@@ -132,7 +130,7 @@ namespace Catalog.Tests
             cell(5, "2");
             Assert.Equal(new[] { "Выдача", "Подсказка" }, cell(5, "6"));
             cell(6, "4");
-            Assert.Equal(9, Convert.ToInt32(Value("select count from elements where id=@p0", id)));
+            Assert.Equal(9, Convert.ToInt32(Scalar("select count from elements where id=@p0", id)));
             DataTable ops = new Sql().GetOperationsByIdComp(id);
             Assert.Equal(2, ops.Rows.Count);
             Assert.Equal(5, ops.Select("type=2").Single()["count"]);

@@ -17,20 +17,23 @@ namespace Catalog.Tests
     {
         const BindingFlags Any = BindingFlags.Instance | BindingFlags.NonPublic | BindingFlags.Public;
 
-        public static T Get<T>(object owner, string name)
+        // The owner's type and its bases, where private members of each stand.
+        static IEnumerable<Type> Types(object owner)
         {
             for (Type t = owner.GetType(); t != null; t = t.BaseType)
-            {
-                FieldInfo f = t.GetField(name, Any);
-                if (f != null) return (T)f.GetValue(owner);
-            }
-            throw new MissingFieldException(name);
+                yield return t;
+        }
+
+        public static T Get<T>(object owner, string name)
+        {
+            FieldInfo f = Types(owner).Select(t => t.GetField(name, Any)).FirstOrDefault(x => x != null);
+            if (f == null) throw new MissingFieldException(name);
+            return (T)f.GetValue(owner);
         }
 
         public static object Call(object owner, string name, params object[] args)
         {
-            MethodInfo m = Enumerable.Range(0, 4).Select(i => Enumerable.Range(0, i).Aggregate(owner.GetType(), (t, _) => t.BaseType ?? t))
-                .SelectMany(t => t.GetMethods(Any)).First(x => x.Name == name && x.GetParameters().Length == args.Length
+            MethodInfo m = Types(owner).SelectMany(t => t.GetMethods(Any)).First(x => x.Name == name && x.GetParameters().Length == args.Length
                 && (args.Length == 0 || x.GetParameters()[0].ParameterType.IsInstanceOfType(args[0]) || args[0] == null));
             try { return m.Invoke(owner, args); }
             catch (TargetInvocationException e) { System.Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(e.InnerException).Throw(); throw; }
