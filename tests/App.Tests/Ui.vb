@@ -121,6 +121,12 @@ Namespace Catalog.Tests
         Protected Sub EscolherArquivo(ByVal Dialogo As String, ByVal Botao As String, ByVal Arquivo As String)
             Dim Dlg As Object = Member(Form, Dialogo)
             Dialogs(Sub() Click(Form, Botao), Sub(D)
+                                                  ' Mono's dialog makes the folder's thumbnails on a thread that Invokes the
+                                                  ' dialog while holding a lock that closing it takes: let them finish first.
+                                                  For I As Integer = 1 To 20
+                                                      Application.DoEvents()
+                                                      Threading.Thread.Sleep(25)
+                                                  Next
                                                   CType(Member(Dlg, "fileNameComboBox"), ComboBox).Text = Arquivo
                                                   CType(Member(Dlg, "openSaveButton"), Button).PerformClick()
                                               End Sub)
