@@ -48,6 +48,9 @@ namespace Catalog
             //Картинкой корпуса делаем no image
             pictureBox_korpus.Image = Resource1.NoImage;
 
+            //Mono не вызывает RowContextMenuStripNeeded: меню строк назначаем самой таблице
+            dataGridView1.ContextMenuStrip = contextMenu_datagrid;
+
             //Привязали событие бинд элемента
             bind_elem.PositionChanged += bind_elem_PositionChanged;
         }
@@ -219,6 +222,8 @@ namespace Catalog
             DataTable dt = null;
 
             
+            //Под Mono кнопочная ячейка, если она текущая, "покидается" уже после удаления своего столбца: снимаем текущую ячейку заранее
+            dataGridView1.CurrentCell = null;
             dataGridView1.Columns.Clear();
             //Заполняем таблицу (dataGridView) компонентами
             try
@@ -393,6 +398,8 @@ namespace Catalog
         //Перегрузка функции обновления (для поисковик)
         private void Form1_Load(DataTable dt)
         {
+            //Под Mono кнопочная ячейка, если она текущая, "покидается" уже после удаления своего столбца: снимаем текущую ячейку заранее
+            dataGridView1.CurrentCell = null;
             dataGridView1.Columns.Clear();
             //Заполняем таблицу (dataGridView) компонентами
             try

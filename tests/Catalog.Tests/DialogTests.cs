@@ -123,7 +123,7 @@ namespace Catalog.Tests
             int id = Element("555", 10, leaf, 2);
             Select("Логика");
             Func<int, string, System.Collections.Generic.List<string>> cell = (column, count) => Ui.Dialogs(
-                () => Ui.Call(form, "dataGridView1_CellContentClick", null, new DataGridViewCellEventArgs(column, 0)),
+                () => Ui.Mouse(Ui.Get<DataGridView>(form, "dataGridView1"), column, 0),
                 f => { if (f.GetType().Namespace == "Catalog") { Ui.Fill(f, "textBox_count", count); Ui.Call(f, "button_ok_Click", null, EventArgs.Empty); if (f.DialogResult == DialogResult.None) f.DialogResult = DialogResult.Cancel; } else f.DialogResult = DialogResult.OK; });
 
             cell(5, "3");

@@ -111,8 +111,12 @@ namespace Catalog.Tests
             {
                 Element("R1", 1, capacitors);
                 Click(form, Node(form, "Резисторы"));
+                Ui.Mouse(Grid(form), 0, 1, right: true);
+                // Mono's right-click selects the row under it; held with Shift, as here, it keeps the rows from the first
                 foreach (DataGridViewRow row in Grid(form).Rows) row.Selected = true;
-                Ui.Call(form, "вырезатьВыделенныеToolStripMenuItem_Click", null, System.EventArgs.Empty);
+                ContextMenuStrip menu = Ui.Get<ContextMenuStrip>(form, "contextMenu_datagrid");
+                Assert.True(menu.Visible);
+                menu.Items.Cast<ToolStripItem>().First(i => i.Text == "Вырезать выделенные").PerformClick();
                 Click(form, Node(form, "Конденсаторы"));
                 Assert.Equal(new[] { "Результат вставки" }, Ui.Answer(DialogResult.OK, () => Ui.Call(form, "вставитьЭлементToolStripMenuItem_Click", null, System.EventArgs.Empty)));
                 Assert.Equal(new[] { "C1", "R1", "R2" }, Names(form));

@@ -78,6 +78,22 @@ namespace Catalog.Tests
             return lines().Skip(before).First().Split('\t')[1];
         }
 
+        // A click of the mouse's left or right button over a grid cell, through the grid's own handling of the
+        // button's down and up messages, as the window system hands them over.
+        public static void Mouse(DataGridView grid, int column, int row, bool right = false)
+        {
+            System.Drawing.Rectangle cell = grid.GetCellDisplayRectangle(column, row, false);
+            IntPtr at = (IntPtr)(((cell.Top + cell.Height / 2) << 16) | (cell.Left + cell.Width / 2));
+            int down = right ? 0x204 : 0x201;
+            MethodInfo wndProc = typeof(Control).GetMethod("WndProc", Any);
+            try
+            {
+                wndProc.Invoke(grid, new object[] { Message.Create(grid.Handle, down, (IntPtr)(right ? 2 : 1), at) });
+                wndProc.Invoke(grid, new object[] { Message.Create(grid.Handle, down + 1, IntPtr.Zero, at) });
+            }
+            catch (TargetInvocationException e) { System.Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(e.InnerException).Throw(); }
+        }
+
         public static void Set(object owner, string name, object value)
         {
             owner.GetType().GetField(name, Any).SetValue(owner, value);
