@@ -25,7 +25,7 @@ namespace Catalog
             // 
             this.pictureBox_korpus.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
             this.pictureBox_korpus.Location = new System.Drawing.Point(204, 12);
-            this.pictureBox_korpus.Size = new System.Drawing.Size(160, 130);
+            this.pictureBox_korpus.Size = new System.Drawing.Size(222, 130);
             this.pictureBox_korpus.SizeMode = System.Windows.Forms.PictureBoxSizeMode.Zoom;
             // 
             // label_name
@@ -37,39 +37,39 @@ namespace Catalog
             // textBox_name
             // 
             this.textBox_name.Location = new System.Drawing.Point(204, 170);
-            this.textBox_name.Size = new System.Drawing.Size(160, 20);
+            this.textBox_name.Size = new System.Drawing.Size(222, 20);
             // 
             // button_image
             // 
             this.button_image.Location = new System.Drawing.Point(204, 196);
-            this.button_image.Size = new System.Drawing.Size(160, 23);
+            this.button_image.Size = new System.Drawing.Size(222, 23);
             this.button_image.Text = "Картинка...";
             this.button_image.Click += new System.EventHandler(this.button_image_Click);
             // 
             // button_add
             // 
             this.button_add.Location = new System.Drawing.Point(204, 227);
-            this.button_add.Size = new System.Drawing.Size(52, 23);
+            this.button_add.Size = new System.Drawing.Size(72, 23);
             this.button_add.Text = "Добавить";
             this.button_add.Click += new System.EventHandler(this.button_add_Click);
             // 
             // button_change
             // 
-            this.button_change.Location = new System.Drawing.Point(258, 227);
-            this.button_change.Size = new System.Drawing.Size(52, 23);
+            this.button_change.Location = new System.Drawing.Point(279, 227);
+            this.button_change.Size = new System.Drawing.Size(72, 23);
             this.button_change.Text = "Изменить";
             this.button_change.Click += new System.EventHandler(this.button_change_Click);
             // 
             // button_delete
             // 
-            this.button_delete.Location = new System.Drawing.Point(312, 227);
-            this.button_delete.Size = new System.Drawing.Size(52, 23);
+            this.button_delete.Location = new System.Drawing.Point(354, 227);
+            this.button_delete.Size = new System.Drawing.Size(72, 23);
             this.button_delete.Text = "Удалить";
             this.button_delete.Click += new System.EventHandler(this.button_delete_Click);
             // 
             // Corpusa
             // 
-            this.ClientSize = new System.Drawing.Size(376, 262);
+            this.ClientSize = new System.Drawing.Size(438, 262);
             this.Controls.Add(this.listBox_korpus);
             this.Controls.Add(this.pictureBox_korpus);
             this.Controls.Add(this.label_name);
