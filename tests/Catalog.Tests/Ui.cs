@@ -35,6 +35,12 @@ namespace Catalog.Tests
         {
             MethodInfo m = Types(owner).SelectMany(t => t.GetMethods(Any)).First(x => x.Name == name && x.GetParameters().Length == args.Length
                 && (args.Length == 0 || x.GetParameters()[0].ParameterType.IsInstanceOfType(args[0]) || args[0] == null));
+            return Invoke(m, owner, args);
+        }
+
+        // Runs m, throwing what it threw rather than the reflection wrapper around it.
+        static object Invoke(MethodInfo m, object owner, params object[] args)
+        {
             try { return m.Invoke(owner, args); }
             catch (TargetInvocationException e) { System.Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(e.InnerException).Throw(); throw; }
         }
@@ -86,12 +92,8 @@ namespace Catalog.Tests
             IntPtr at = (IntPtr)(((cell.Top + cell.Height / 2) << 16) | (cell.Left + cell.Width / 2));
             int down = right ? 0x204 : 0x201;
             MethodInfo wndProc = typeof(Control).GetMethod("WndProc", Any);
-            try
-            {
-                wndProc.Invoke(grid, new object[] { Message.Create(grid.Handle, down, (IntPtr)(right ? 2 : 1), at) });
-                wndProc.Invoke(grid, new object[] { Message.Create(grid.Handle, down + 1, IntPtr.Zero, at) });
-            }
-            catch (TargetInvocationException e) { System.Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(e.InnerException).Throw(); }
+            Invoke(wndProc, grid, Message.Create(grid.Handle, down, (IntPtr)(right ? 2 : 1), at));
+            Invoke(wndProc, grid, Message.Create(grid.Handle, down + 1, IntPtr.Zero, at));
         }
 
         public static void Set(object owner, string name, object value)
