@@ -541,7 +541,7 @@ namespace Catalog
                     }
                 }
             }
-            catch (Exception) { MessageBox.Show(dt.Columns.Count.ToString()); }
+            catch (Exception ex) { MessageBox.Show(ex.Message); }
         }
 
 
@@ -612,13 +612,15 @@ namespace Catalog
                     return;
                 }
 
-                FileStream fs_pdf = new FileStream("tmp.pdf", FileMode.Create);
+                //Своё имя файла на каждый просмотр: прежний может быть занят программой просмотра
+                string tmp_pdf = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName() + ".pdf");
+                FileStream fs_pdf = new FileStream(tmp_pdf, FileMode.Create);
                 fs_pdf.Write(data_pdf, 0, data_pdf.Length);
                 fs_pdf.Close();
 
                 //Запустить с этим файлом программу просмотра
                 Process process_pdf = new Process();
-                process_pdf.StartInfo.FileName = "tmp.pdf";
+                process_pdf.StartInfo.FileName = tmp_pdf;
                 process_pdf.StartInfo.WindowStyle = ProcessWindowStyle.Normal;
                 try
                 {
@@ -663,14 +665,14 @@ namespace Catalog
         //Событие измения текста в поисковике
         private void textBox_search_elem_TextChanged(object sender, EventArgs e)
         {
-            textBox_search_elem.Text = textBox_search_elem.Text.Trim();
+            textBox_search_elem.Text = textBox_search_elem.Text.TrimStart();
 
             //НЕ работает SQL'ский символ '
             if (textBox_search_elem.Text.Contains("'"))
             {
                 toolTip1.Show("Запрещенный символ \'", textBox_search_elem, 2000);
                 toolTip1.Show("Запрещенный символ \'", textBox_search_elem, 2000);
-                textBox_search_elem.Text = textBox_search_elem.Text.Substring(0, textBox_search_elem.Text.Length - 1);
+                textBox_search_elem.Text = textBox_search_elem.Text.Replace("'", "");
                 textBox_search_elem.SelectionStart = textBox_search_elem.Text.Length;
                 return;
             }
@@ -1091,6 +1093,7 @@ namespace Catalog
         //Событие ресайза формы
         private void Form1_Resize(object sender, EventArgs e)
         {
+            if (this.WindowState == FormWindowState.Minimized) { return; }
             settings.width_main = this.Width.ToString();
             settings.height_main = this.Height.ToString();
             settings.Save();
@@ -1136,7 +1139,7 @@ namespace Catalog
                 int ind = 2;
                 for (int i = 0; i < dt.Rows.Count; i++)
                 {
-                    int porog = (int)dt.Rows[i]["porog"];
+                    int porog = dt.Rows[i]["porog"] != DBNull.Value ? (int)dt.Rows[i]["porog"] : 0;
                     int count = (int)dt.Rows[i]["count"];
 
                     if (count < porog)

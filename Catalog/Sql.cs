@@ -111,6 +111,7 @@ namespace Catalog
             {
                 MessageBox.Show("Не удалось подключиться к БД. Проверьте настройки приложения", "Ошибка подлючения", MessageBoxButtons.OK, MessageBoxIcon.Warning);
                 Application.Exit();
+                return 0;
             }
             MySqlCommand cm = cn.CreateCommand();
             cm.CommandText = "select LAST_INSERT_ID()";
@@ -149,6 +150,7 @@ namespace Catalog
             {
                 MessageBox.Show("Не удалось подключиться к БД. Проверьте настройки приложения", "Ошибка подлючения", MessageBoxButtons.OK, MessageBoxIcon.Warning);
                 Application.Exit();
+                return 0;
             }
             MySqlCommand cm = cn.CreateCommand();
 
@@ -221,7 +223,7 @@ namespace Catalog
         {
             MemoryStream ms = new MemoryStream();
             bmp.Save(ms, System.Drawing.Imaging.ImageFormat.Jpeg);
-            byte[] imageArray = ms.GetBuffer();
+            byte[] imageArray = ms.ToArray();
             bmp.Dispose();
             ms.Close();
             return imageArray;
@@ -284,6 +286,10 @@ namespace Catalog
             MySqlCommand cm = cn.CreateCommand();
             NodeData nodeData = (NodeData)node.Tag;
             int id = nodeData.id;
+            foreach (TreeNode child in node.Nodes)
+            {
+                DeleteTreeNode(child);
+            }
             cm.CommandText = "delete from tree where(id=" + id.ToString() + ")";
             cm.ExecuteNonQuery();
             cm.CommandText = "delete from tree where(id_parent=" + id.ToString() + ")";

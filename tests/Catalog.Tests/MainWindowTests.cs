@@ -143,6 +143,9 @@ namespace Catalog.Tests
             DataTable tree = null;
             Assert.Equal(new[] { "Ошибка подлючения" }, Ui.Answer(DialogResult.OK, () => tree = new Sql().GetTreeByIdParent(0)));
             Assert.Equal(0, tree.Rows.Count);
+            TreeNode node = new TreeNode("Новый") { Tag = new NodeData() };
+            Assert.Equal(new[] { "Ошибка подлючения" }, Ui.Answer(DialogResult.OK, () => Assert.Equal(0, new Sql().AddTreeNode(node))));
+            Application.DoEvents(); // takes the quit that Application.Exit posted, which would end the next test's dialog
         }
 }
 }

@@ -108,6 +108,7 @@ namespace Catalog.Tests
             int under = Element("КТ315", 2, leaf, 5, "315");
             int above = Element("КТ361", 20, leaf, 5, "361");
             Element("КТ3102", 0, leaf, 1, "");
+            Exec("insert into elements(name, count, id_tree) values('КТ972', 0, @p0)", leaf);
             Action<int, Sql.TypeOperation, DateTime, int> op = (id, type, date, count) =>
                 Exec("insert into operations(date, type, id_component, count) values(@p0, @p1, @p2, @p3)", sql.DateToStr(date), (int)type, id, count);
             op(under, Sql.TypeOperation.DecreaseCount, start.AddDays(1), 3);
@@ -149,8 +150,10 @@ namespace Catalog.Tests
 
             rows.Position = 0;
             string opened = Ui.Opened(() => Ui.Call(form, "dataGridView1_CellContentClick", null, datasheet));
-            Assert.Equal("tmp.pdf", System.IO.Path.GetFileName(opened));
             Assert.Equal(pdf, System.IO.File.ReadAllBytes(opened));
+            // a viewer that keeps the first file locked
+            using (System.IO.File.Open(opened, System.IO.FileMode.Open, System.IO.FileAccess.Read, System.IO.FileShare.None))
+                Assert.Equal(pdf, System.IO.File.ReadAllBytes(Ui.Opened(() => Ui.Call(form, "dataGridView1_CellContentClick", null, datasheet))));
 
             rows.Position = 1;
             Settings.GetInstance().ind_site_datasheet = "1";
