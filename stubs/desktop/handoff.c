@@ -1,7 +1,7 @@
 /* Stand-in for the desktop's hand-off (browser, mail client, PDF viewer, spreadsheet). Mono 6.8 on Linux
  * never reaches xdg-open from Process.Start with shell execute: it first runs the file itself and gives up
  * when that fails. Preloaded (LD_PRELOAD) into the program, this library lets that first try succeed for a
- * file that is not executable (tmp.pdf, report.xml) or an address (mailto:..., scheme://...), and turns its
+ * file that is not executable (a datasheet's .pdf, report.xml) or an address (mailto:..., scheme://...), and turns its
  * exec into one of HANDOFF_OPENER with what was to be opened, so the program's own calls stay as they are.
  * Build: gcc -shared -fPIC -o handoff.so handoff.c -ldl */
 #define _GNU_SOURCE
