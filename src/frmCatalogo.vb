@@ -52,13 +52,15 @@ Public Class frmCatalogo
     End Sub
     ''' <summary>
     ''' Runs on ImgThread, so it opens its own connection instead of the shared Conexao, which the
-    ''' caller closes right after starting the thread. The cover row is found by capas.id_imagem =
+    ''' caller closes right after starting the thread, keeps its query out of the shared Sql and
+    ''' sets the controls on the form's thread. The cover row is found by capas.id_imagem =
     ''' idRegisto.
     ''' </summary>
     Sub GetImagem()
 
         Dim Conexao As New OleDbConnection
         Dim Comando As OleDbCommand
+        Dim Sql As String
 
         Conexao.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data source=" & Application.StartupPath & "\" & ArquivoBD
         Conexao.Open()
@@ -81,17 +83,21 @@ Public Class frmCatalogo
             ' The stream stays open because Image.FromStream needs it for as long as the image is
             ' in use.
             Dim ms As New System.IO.MemoryStream(bytes)
-            picImagem.Image = Image.FromStream(ms)
+            Invoke(Sub()
+                       picImagem.Image = Image.FromStream(ms)
 
-            btnApagarImagem.Enabled = True
-            btnImprimir.Enabled = True
-            btnGuardarArquivo.Enabled = True
+                       btnApagarImagem.Enabled = True
+                       btnImprimir.Enabled = True
+                       btnGuardarArquivo.Enabled = True
+                   End Sub)
 
         Else
-            picImagem.Image = Image.FromFile(Application.StartupPath & IO.Path.DirectorySeparatorChar & "no_picture.jpg", True)
-            btnApagarImagem.Enabled = False
-            btnImprimir.Enabled = False
-            btnGuardarArquivo.Enabled = False
+            Invoke(Sub()
+                       picImagem.Image = Image.FromFile(Application.StartupPath & IO.Path.DirectorySeparatorChar & "no_picture.jpg", True)
+                       btnApagarImagem.Enabled = False
+                       btnImprimir.Enabled = False
+                       btnGuardarArquivo.Enabled = False
+                   End Sub)
         End If
 
         DR.Close()
@@ -394,6 +400,7 @@ Public Class frmCatalogo
 
             Comando = New OleDbCommand(Sql, Conexao)
             Comando.CommandType = CommandType.Text
+            Comando.ExecuteNonQuery()
 
             Dim fs As New System.IO.FileStream(CaminhoImagem, IO.FileMode.Open, IO.FileAccess.Read)
             Dim reader As New System.IO.BinaryReader(fs)
@@ -555,7 +562,7 @@ Public Class frmCatalogo
         Dim myProcess As New Process
         ' Opens the default mail client with the borrower's address and the item title as the
         ' subject.
-        Process.Start("mailto:" & Trim(txtEmail.Text) & "?subject=" & Trim(txtTitulo.Text) & "&body=Estou solicitando a devolução do item emprestado.")
+        Process.Start("mailto:" & Trim(txtEmail.Text) & "?subject=" & Uri.EscapeDataString(Trim(txtTitulo.Text)) & "&body=Estou solicitando a devolução do item emprestado.")
 
     End Sub
     Private Sub btnListagem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnListagem.Click

@@ -18,7 +18,8 @@ Namespace Catalog.Tests
             Pesquisar()
             Selecionar(Titulo)
             Invoke(Form, "lvRegistos_DoubleClick", Nothing, EventArgs.Empty)
-            CType(Member(Form, "ImgThread"), Threading.Thread).Join()
+            ' The cover is set through the form's thread, so this one keeps taking messages meanwhile
+            While CType(Member(Form, "ImgThread"), Threading.Thread).IsAlive : Application.DoEvents() : End While
         End Sub
 
         <Fact>
@@ -77,7 +78,10 @@ Namespace Catalog.Tests
             Incluir("It's Alien", "DVDs", "nave", Nome:="Rui", Email:="rui@example.org", Capa:=Arquivo)
             Assert.Equal(IO.Path.GetDirectoryName(Arquivo), IO.File.ReadAllLines(IO.Path.Combine(Pasta, "config.ini"))(0))
 
+            Dim Threads As New List(Of Threading.Thread)
+            AddHandler Ctl(Of Button)("btnImprimir").EnabledChanged, Sub() Threads.Add(Threading.Thread.CurrentThread)
             Editar("It's Alien")
+            Assert.Equal({Threading.Thread.CurrentThread}, Threads.Distinct())
             Assert.True(Ctl(Of RadioButton)("rbAccaoDVDs").Checked)
             Assert.True(Ctl(Of RadioButton)("rbAccaoEmprestado").Checked)
             Assert.Equal("Rui", Ctl(Of TextBox)("txtNome").Text)
@@ -86,6 +90,7 @@ Namespace Catalog.Tests
             Assert.Equal(Color.Red.ToArgb(), CType(Ctl(Of PictureBox)("picImagem").Image, Bitmap).GetPixel(1, 1).ToArgb())
 
             Ctl(Of TextBox)("txtTitulo").Text = "Aliens"
+            Ctl(Of TextBox)("txtImagemCapa").Text = Arquivo
             Answer(DialogResult.OK, Sub() Click(Form, "btnAccao"))
             Assert.True(Ctl(Of Panel)("pnlLista").Visible)
             Assert.Equal({"Aliens"}, Titulos())
