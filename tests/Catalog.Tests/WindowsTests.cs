@@ -150,6 +150,7 @@ namespace Catalog.Tests
 
             rows.Position = 0;
             string opened = Ui.Opened(() => Ui.Call(form, "dataGridView1_CellContentClick", null, datasheet));
+            Assert.Equal(".pdf", System.IO.Path.GetExtension(opened));
             Assert.Equal(pdf, System.IO.File.ReadAllBytes(opened));
             // a viewer that keeps the first file locked
             using (System.IO.File.Open(opened, System.IO.FileMode.Open, System.IO.FileAccess.Read, System.IO.FileShare.None))
