@@ -777,8 +777,7 @@ Public Class frmCatalogo
             Dim Msg As MsgBoxResult
 
             Msg = MsgBox("Confirma exclusão deste item ? ", MsgBoxStyle.YesNo, "Deletar")
-            ' 6 is MsgBoxResult.Yes.
-            If Msg = 6 Then
+            If Msg = MsgBoxResult.Yes Then
                 EliminarRegisto(Id, Tipo, Titulo)
                 btnPesquisar_Click(sender, e)
 
