@@ -112,7 +112,7 @@ namespace Catalog.Tests
                 Element("R1", 1, capacitors);
                 Click(form, Node(form, "Резисторы"));
                 Ui.Mouse(Grid(form), 0, 1, right: true);
-                // Mono's right-click selects the row under it; held with Shift, as here, it keeps the rows from the first
+                // Mono's right-click selects only the row under it (with Shift it keeps the selection): the rows are selected after it
                 foreach (DataGridViewRow row in Grid(form).Rows) row.Selected = true;
                 ContextMenuStrip menu = Ui.Get<ContextMenuStrip>(form, "contextMenu_datagrid");
                 Assert.True(menu.Visible);
